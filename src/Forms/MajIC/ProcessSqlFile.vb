@@ -1,0 +1,79 @@
+Imports System.IO
+Imports Lordaren.Elevage.Objets.MajIC
+Imports GallaTor.Objets.Core
+Imports GallaTor.UI.Core
+
+Namespace Forms.MajIC
+''' <summary>
+''' Formulaire de traitement d'un fichier SQL en erreur
+''' </summary>
+''' <remarks></remarks>
+Public NotInheritable Class ProcessSqlFile
+
+#Region "Variables internes"
+
+    Private _Initialized As Boolean
+
+#End Region
+
+#Region "Constructeurs"
+
+    ''' <summary>
+    ''' Initialise les composants du formulaire
+    ''' </summary>
+    Public Sub New()
+
+        ' Cet appel est requis par le concepteur.
+        InitializeComponent()
+
+    End Sub
+
+#End Region
+
+#Region "Evènements formulaires"
+
+    ''' <summary>
+    ''' Replaces the designer limits (0 to 9999999, value 0) so a batch holds 1 to 999999 whole
+    ''' records, with 1000 by default.
+    ''' </summary>
+    Private Sub ProcessSqlFile_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+
+        With TxtNbEnrParLot
+            .MinimumValue = 1
+            .MaximumValue = 999999
+            ' Six characters fit the largest allowed value, 999999.
+            .MaxLength = 6
+            .MaximumDecimales = 0
+            .Value = 1000
+        End With
+
+    End Sub
+
+    Private Sub Btn_Quitter_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_Quitter.Click
+
+        Me.Close()
+
+    End Sub
+
+    Private Sub btnTraitement_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnTraitement.Click
+
+        ' An empty or blank path or a missing file stops here, before any control is locked.
+        If String.IsNullOrEmpty(ctlSqlFile.NomFichier.Trim()) Or Not File.Exists(ctlSqlFile.NomFichier) Then
+            UserMessage.MessageCritical("Fichier non valide", "Le fichier à traiter n'est pas défini ou n'est pas valide !")
+            Return
+        End If
+
+        Btn_Quitter.Enabled = False
+        ctlSqlFile.TextEnabled = False
+        btnTraitement.Enabled = False
+
+        Btn_Quitter.Enabled = True
+        ctlSqlFile.TextEnabled = True
+        btnTraitement.Enabled = True
+
+    End Sub
+
+#End Region
+
+End Class
+End Namespace
