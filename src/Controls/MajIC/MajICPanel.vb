@@ -47,7 +47,7 @@ Namespace Controls.MajIC
             ' Cet appel est requis par le concepteur.
             InitializeComponent()
 
-            ArgumentNullException.ThrowIfNull(oElt, NameOf(oElt))
+            If oElt Is Nothing Then Throw New ArgumentNullException(NameOf(oElt))
 
             ' Both constructors start by showing the last update date.
             Me._TypeInfoAffiche = Objets.MajIC.TypeInfoAffiche.Date_MAJ
@@ -383,7 +383,7 @@ Namespace Forms.MajIC
         Private _Action As GallaTor.Objets.Core.ActionRealiseSurObjet
 
         Public Sub New(currentElement As Lordaren.Elevage.Objets.MajIC.Element, action As GallaTor.Objets.Core.ActionRealiseSurObjet)
-            ArgumentNullException.ThrowIfNull(currentElement, NameOf(currentElement))
+            If currentElement Is Nothing Then Throw New ArgumentNullException(NameOf(currentElement))
 
             ' The arguments hold the result of Copy rather than the caller's instance.
             Me._CurrentElement = currentElement.Copy
@@ -414,7 +414,7 @@ Namespace Forms.MajIC
         Private _Action As GallaTor.Objets.Core.ActionRealiseSurObjet
 
         Public Sub New(currentInstruction As Lordaren.Elevage.Objets.MajIC.InstructionSql, action As GallaTor.Objets.Core.ActionRealiseSurObjet)
-            ArgumentNullException.ThrowIfNull(currentInstruction, NameOf(currentInstruction))
+            If currentInstruction Is Nothing Then Throw New ArgumentNullException(NameOf(currentInstruction))
 
             ' The arguments hold the result of Copy rather than the caller's instance.
             Me._CurrentInstruction = currentInstruction.Copy

@@ -50,7 +50,7 @@ Partial Public NotInheritable Class MajElement
     End Property
 
     Public Sub LoadElement(elem As Lordaren.Elevage.Objets.MajIC.Element, mode As GallaTor.Objets.Core.ModeMajObjet)
-        ArgumentNullException.ThrowIfNull(elem, "elem")
+        If elem Is Nothing Then Throw New ArgumentNullException("elem")
         ' From here on the form edits and saves _Element, not elem. ElementUpdated passes _Element
         ' back to the caller, so the caller should take the result from the event rather than from
         ' its own reference.

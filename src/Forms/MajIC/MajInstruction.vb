@@ -86,7 +86,7 @@ Public NotInheritable Class MajInstruction
 
         ' Instruction must be set before the form is shown, otherwise loading stops here with an
         ' exception.
-        System.ArgumentNullException.ThrowIfNull(_Instruction, "_Instruction")
+        If _Instruction Is Nothing Then Throw New System.ArgumentNullException("_Instruction")
 
         LoadInstruction(_Instruction, _ModeMaj)
 

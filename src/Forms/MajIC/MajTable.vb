@@ -98,7 +98,7 @@ Namespace Forms.MajIC
 		''' <param name="mode">Mode de travail avec l'objet</param>
 		Public Sub LoadTable(ByVal tbl As Table, ByVal mode As ModeMajObjet)
 
-			ArgumentNullException.ThrowIfNull(tbl, NameOf(tbl))
+			If tbl Is Nothing Then Throw New ArgumentNullException(NameOf(tbl))
 			' The window works on a copy of the table, so the caller's object is left as it was
 			' unless it handles TableUpdated, which carries this copy.
 			_Table = tbl.Copy()

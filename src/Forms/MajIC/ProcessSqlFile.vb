@@ -8,7 +8,7 @@ Namespace Forms.MajIC
 ''' Formulaire de traitement d'un fichier SQL en erreur
 ''' </summary>
 ''' <remarks></remarks>
-Public NotInheritable Class ProcessSqlFile
+Partial Public NotInheritable Class ProcessSqlFile
 
 #Region "Variables internes"
 

@@ -28,7 +28,7 @@ Public NotInheritable Class TableUpdatedEventArgs
     Public Sub New(ByVal currentTable As Table, ByVal action As ActionRealiseSurObjet)
 
         ' A missing table is rejected here, before Copy is called on it.
-        ArgumentNullException.ThrowIfNull(currentTable, NameOf(currentTable))
+        If currentTable Is Nothing Then Throw New ArgumentNullException(NameOf(currentTable))
 
         ' Handlers get the object returned by Copy, not the instance passed in; action is stored
         ' unchecked.
