@@ -53,6 +53,7 @@ Namespace Controls.MajIC
             Me._TypeInfoAffiche = Objets.MajIC.TypeInfoAffiche.Date_MAJ
             Me._NumLigne = oElt.NumLigne
             Me._NumColonne = oElt.NumColonne
+            Me.CurrentElement = oElt
         End Sub
 
         ''' <summary>

@@ -67,9 +67,20 @@ Partial Public NotInheritable Class ProcessSqlFile
         ctlSqlFile.TextEnabled = False
         btnTraitement.Enabled = False
 
-        Btn_Quitter.Enabled = True
-        ctlSqlFile.TextEnabled = True
-        btnTraitement.Enabled = True
+        ' The controls are unlocked again whatever the outcome.
+        Try
+            Dim resultat As TraitementFichierSql = TraitementFichierSql.Executer(ctlSqlFile.NomFichier, CInt(TxtNbEnrParLot.Value))
+            If resultat.LotEnErreur = 0 Then
+                UserMessage.MessageInformation("Traitement terminé", resultat.NombreExecutees & " instruction(s) exécutée(s).")
+            Else
+                UserMessage.MessageCritical("Traitement interrompu", "Le lot n°" & resultat.LotEnErreur & " a échoué et a été annulé : " & resultat.Erreur &
+                                            Environment.NewLine & resultat.NombreExecutees & " instruction(s) exécutée(s) sur " & resultat.NombreInstructions & ".")
+            End If
+        Finally
+            Btn_Quitter.Enabled = True
+            ctlSqlFile.TextEnabled = True
+            btnTraitement.Enabled = True
+        End Try
 
     End Sub
 
