@@ -97,6 +97,8 @@ Partial Public NotInheritable Class MajElement
             End If
         End If
         Me.dBindElement.DataSource = _Element
+        ' Mono clears the designer's DataMember while the parent source initializes: set it again.
+        Me.dBindTables.DataMember = "Tables"
         MajBoutons()
     End Sub
 

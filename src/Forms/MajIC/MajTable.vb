@@ -120,6 +120,8 @@ Namespace Forms.MajIC
 			LoadCombos()
 			' - des infos de la table dans la fenêtre (view-model)
 			dBindTable.DataSource = _Table
+			' Mono clears the designer's DataMember while the parent source initializes: set it again.
+			dBindInstructions.DataMember = "InstructionsSql"
 			' Runs after the binding is set so that the erase mode read from the combo is the one
 			' loaded from the table.
 			MajAfficheSqlEffacement()
