@@ -1,4 +1,3 @@
-Imports System.ComponentModel
 Imports Npgsql
 
 Namespace Global.Lordaren.Elevage.Objets.MajIC
@@ -8,9 +7,11 @@ Namespace Global.Lordaren.Elevage.Objets.MajIC
     ''' </summary>
     Public NotInheritable Class InstructionSql
         Inherits ObjetMajIC
-        Implements INotifyPropertyChanged
 
-        Public Event PropertyChanged As PropertyChangedEventHandler Implements INotifyPropertyChanged.PropertyChanged
+        ''' <summary>
+        ''' Tells the bindings that the "soit …" text follows a new time-out.
+        ''' </summary>
+        Public Event TimeOutInfoChanged As EventHandler
 
         Private _TimeOutSeconds As Integer = 21600
 
@@ -28,7 +29,7 @@ Namespace Global.Lordaren.Elevage.Objets.MajIC
             End Get
             Set(value As Integer)
                 _TimeOutSeconds = value
-                RaiseEvent PropertyChanged(Me, New PropertyChangedEventArgs(NameOf(TimeOutInfo)))
+                RaiseEvent TimeOutInfoChanged(Me, EventArgs.Empty)
             End Set
         End Property
 
