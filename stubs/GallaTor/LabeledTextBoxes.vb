@@ -390,8 +390,8 @@ Namespace GallaTor.Winforms.KryptonToolkit.Controls
                 If Not _ErrorContentBackColor.IsEmpty Then back = _ErrorContentBackColor
                 If Not _ErrorTextColor.IsEmpty Then fore = _ErrorTextColor
             End If
-            If back.IsEmpty Then _Box.ResetBackColor() Else _Box.BackColor = back
-            If fore.IsEmpty Then _Box.ResetForeColor() Else _Box.ForeColor = fore
+            _Box.BackColor = If(back.IsEmpty, SystemColors.Window, back)
+            _Box.ForeColor = If(fore.IsEmpty, SystemColors.WindowText, fore)
         End Sub
 
         Private Function LineHeight() As Integer
