@@ -11,7 +11,7 @@ Public Class ObjetsMajICTests
 
     Private Shared Function NouvelElement() As Element
         Dim elt As New Element With {.NumColonne = 2, .NumLigne = 3, .TypePanel = TypePanel.Fichier, .Titre = "FIC", .Description = "Un fichier",
-                                     .ProcGlobaleDebutFullName = "public.spglbe_a", .ModeRechargement = ModeRechargement.ParLot}
+                                     .ProcGlobaleDebutFullName = "essai.spglbe_a", .ModeRechargement = ModeRechargement.ParLot}
         Dim t1 As New Table With {.TitreTable = "T1", .NomTableLocale = "ic.t1", .ModeEffacement = ModeEffacement.SqlEffacement, .SqlEffacement = "annee < 2000"}
         t1.InstructionsSql.Add(NouvelleInstruction(1, "SELECT 1"))
         t1.InstructionsSql.Add(NouvelleInstruction(2, "SELECT 2"))
@@ -33,7 +33,7 @@ Public Class ObjetsMajICTests
 
         Dim lu = Element.Load(elt.IdElement)
         Assert.False(lu.IsDirty)
-        Assert.Equal({"FIC", "Un fichier", "public.spglbe_a"}, {lu.Titre, lu.Description, lu.ProcGlobaleDebutFullName})
+        Assert.Equal({"FIC", "Un fichier", "essai.spglbe_a"}, {lu.Titre, lu.Description, lu.ProcGlobaleDebutFullName})
         Assert.Equal({3, 2, 1, 1}, {lu.NumLigne, lu.NumColonne, CInt(lu.TypePanel), CInt(lu.ModeRechargement)})
         Assert.Equal({"T1", "T2"}, lu.Tables.Select(Function(t) t.TitreTable))
         Assert.Equal("annee < 2000", lu.Tables(0).SqlEffacement)
@@ -136,9 +136,9 @@ Public Class ObjetsMajICTests
     Public Sub EachLoaderListsItsOwnProceduresOnly()
         Preparer()
         For Each prefixe In {"sptbbe_", "sptbch_", "sptbaf_", "spglbe_", "spglaf_"}
-            Executer("CREATE OR REPLACE PROCEDURE public." & prefixe & "test() LANGUAGE sql AS 'SELECT 1'")
+            Executer("CREATE OR REPLACE PROCEDURE essai." & prefixe & "test() LANGUAGE sql AS 'SELECT 1'")
         Next
-        Executer("CREATE OR REPLACE PROCEDURE public.sptbbexautre() LANGUAGE sql AS 'SELECT 1'")
+        Executer("CREATE OR REPLACE PROCEDURE essai.sptbbexautre() LANGUAGE sql AS 'SELECT 1'")
         Dim chargeurs As New Dictionary(Of String, Func(Of StoredProcsCollection)) From {
             {"sptbbe_", AddressOf StoredProcsCollection.LoadProcsTableBefore},
             {"sptbch_", AddressOf StoredProcsCollection.LoadProcsTableCharge},
@@ -146,7 +146,7 @@ Public Class ObjetsMajICTests
             {"spglbe_", AddressOf StoredProcsCollection.LoadProcsGlobalBefore},
             {"spglaf_", AddressOf StoredProcsCollection.LoadProcsGlobalAfter}}
         For Each chargeur In chargeurs
-            Assert.Equal({"public." & chargeur.Key & "test"}, chargeur.Value.Invoke().Select(Function(p) p.FullName))
+            Assert.Equal({"essai." & chargeur.Key & "test"}, chargeur.Value.Invoke().Select(Function(p) p.FullName))
         Next
     End Sub
 
