@@ -23,6 +23,7 @@ Public Class MajICFormsTests
     Private Shared Sub AjouterInstruction(fTable As MajTable, sql As String)
         Piloter(Of MajInstruction)(AddressOf fTable.btnNewInstruction.PerformClick,
             Sub(fInstr)
+                Assert.True(fInstr.txtTimeOut.Validate())
                 fInstr.txtSQL.Text = sql
                 fInstr.cmbTypeConnexionIC.SelectedValue = ConnexionRechargement.InfocentreEDE67
                 Saisir(fInstr.txtTimeOut, Sub() fInstr.txtTimeOut.Value = 7200)

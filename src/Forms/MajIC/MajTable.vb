@@ -331,7 +331,7 @@ Namespace Forms.MajIC
 				.Ordre = (dBindInstructions.Count + 1)
 				.AvecDepartement = False
 				.CodeConnexion = ConnexionRechargement.RechargementEsi
-				.TimeOutSeconds = 6
+				.TimeOutSeconds = 21600
 			End With
 			Using fMajInstruction As MajInstruction = Services.GetRequiredService(Of MajInstruction)
 				fMajInstruction.ModeAdmin = _ModeAdmin
