@@ -7,11 +7,9 @@ Namespace GallaTor.Winforms.KryptonToolkit.Controls
     ''' properties; SelectedValue is the Id of the selected item.
     ''' </summary>
     Public Class LabeledComboBox
-        Inherits KryptonUserControl
+        Inherits LabeledControl
 
-        Private ReadOnly _Label As Global.Krypton.Toolkit.KryptonLabel
         Private ReadOnly _Combo As ComboBox
-        Private _ShowLabel As Boolean = True
 
         ''' <summary>
         ''' Raised when the selection changes to an item (the "SelectedValue" binding listens to it).
@@ -24,34 +22,17 @@ Namespace GallaTor.Winforms.KryptonToolkit.Controls
         Public Event ValueChanged As EventHandler
 
         Public Sub New()
-            _Label = New Global.Krypton.Toolkit.KryptonLabel()
             _Combo = New ComboBox() With {.DropDownStyle = ComboBoxStyle.DropDownList, .DisplayMember = "Description", .ValueMember = "Id"}
-            SuspendLayout()
-            Controls.Add(_Combo)
-            Controls.Add(_Label)
-            ResumeLayout(False)
+            AddInput(_Combo)
             AddHandler _Combo.SelectedIndexChanged, AddressOf Combo_SelectedIndexChanged
-            Height = LineHeight()
         End Sub
 
         Public Property Titre As String
             Get
-                Return _Label.Text
+                Return Caption
             End Get
             Set(value As String)
-                _Label.Text = value
-                PerformLayout()
-            End Set
-        End Property
-
-        Public Property ShowLabel As Boolean
-            Get
-                Return _ShowLabel
-            End Get
-            Set(value As Boolean)
-                _ShowLabel = value
-                _Label.Visible = value
-                PerformLayout()
+                Caption = value
             End Set
         End Property
 
@@ -133,28 +114,6 @@ Namespace GallaTor.Winforms.KryptonToolkit.Controls
         Private Sub OnSelectionChanged()
             If _Combo.SelectedIndex >= 0 Then RaiseEvent SelectedValueChanged(Me, EventArgs.Empty)
             RaiseEvent ValueChanged(Me, EventArgs.Empty)
-        End Sub
-
-        Private Function LineHeight() As Integer
-            Return LabeledLayout.LineHeight(_Label, _Combo.Height)
-        End Function
-
-        Protected Overrides Sub SetBoundsCore(x As Integer, y As Integer, width As Integer, height As Integer, specified As BoundsSpecified)
-            If _Combo IsNot Nothing Then height = LineHeight()
-            MyBase.SetBoundsCore(x, y, width, height, specified)
-        End Sub
-
-        Protected Overrides Sub OnFontChanged(e As EventArgs)
-            MyBase.OnFontChanged(e)
-            If _Combo Is Nothing Then Return
-            Height = LineHeight()
-            PerformLayout()
-        End Sub
-
-        Protected Overrides Sub OnLayout(e As LayoutEventArgs)
-            MyBase.OnLayout(e)
-            If _Combo Is Nothing Then Return
-            LabeledLayout.Arrange(Me, _Label, _ShowLabel, _Combo, Nothing, False)
         End Sub
 
     End Class

@@ -1,48 +1,28 @@
 ' Stand-in for the GallaTor framework, written for this project: labeled text boxes (plain, decimal, file path).
 
-Imports KryptonLabel = Krypton.Toolkit.KryptonLabel
 Imports KryptonTextBox = Krypton.Toolkit.KryptonTextBox
 
 Namespace GallaTor.Winforms.KryptonToolkit.Controls
 
     ''' <summary>A label at the left and a text box filling the rest; Text is the box's text.</summary>
     Public Class LabeledTextBox
-        Inherits KryptonUserControl
+        Inherits LabeledControl
 
-        Private ReadOnly _Label As KryptonLabel
         Private ReadOnly _Box As KryptonTextBox
-        Private _ShowLabel As Boolean = True
         Private _TextBackColor As Color = Color.Empty
 
         Public Sub New()
-            _Label = New KryptonLabel()
             _Box = New KryptonTextBox()
-            SuspendLayout()
-            Controls.Add(_Box)
-            Controls.Add(_Label)
-            ResumeLayout(False)
+            AddInput(_Box)
             AddHandler _Box.TextChanged, Sub(sender, e) OnTextChanged(EventArgs.Empty)
-            Height = LineHeight()
         End Sub
 
         Public Property LabelText As String
             Get
-                Return _Label.Text
+                Return Caption
             End Get
             Set(value As String)
-                _Label.Text = value
-                PerformLayout()
-            End Set
-        End Property
-
-        Public Property ShowLabel As Boolean
-            Get
-                Return _ShowLabel
-            End Get
-            Set(value As Boolean)
-                _ShowLabel = value
-                _Label.Visible = value
-                PerformLayout()
+                Caption = value
             End Set
         End Property
 
@@ -103,8 +83,7 @@ Namespace GallaTor.Winforms.KryptonToolkit.Controls
             End Get
             Set(value As Boolean)
                 _Box.Multiline = value
-                If Not value Then Height = LineHeight()
-                PerformLayout()
+                FitHeight()
             End Set
         End Property
 
@@ -135,28 +114,6 @@ Namespace GallaTor.Winforms.KryptonToolkit.Controls
             End Set
         End Property
 
-        Private Function LineHeight() As Integer
-            Return LabeledLayout.LineHeight(_Label, _Box.PreferredHeight)
-        End Function
-
-        Protected Overrides Sub SetBoundsCore(x As Integer, y As Integer, width As Integer, height As Integer, specified As BoundsSpecified)
-            If _Box IsNot Nothing AndAlso Not _Box.Multiline Then height = LineHeight()
-            MyBase.SetBoundsCore(x, y, width, height, specified)
-        End Sub
-
-        Protected Overrides Sub OnFontChanged(e As EventArgs)
-            MyBase.OnFontChanged(e)
-            If _Box Is Nothing Then Return
-            If Not _Box.Multiline Then Height = LineHeight()
-            PerformLayout()
-        End Sub
-
-        Protected Overrides Sub OnLayout(e As LayoutEventArgs)
-            MyBase.OnLayout(e)
-            If _Box Is Nothing Then Return
-            LabeledLayout.Arrange(Me, _Label, _ShowLabel, _Box, Nothing, _Box.Multiline)
-        End Sub
-
     End Class
 
     ''' <summary>
@@ -165,11 +122,9 @@ Namespace GallaTor.Winforms.KryptonToolkit.Controls
     ''' many decimals or the text does not parse.
     ''' </summary>
     Public Class LabeledDecimalTextBox
-        Inherits KryptonUserControl
+        Inherits LabeledControl
 
-        Private ReadOnly _Label As KryptonLabel
         Private ReadOnly _Box As KryptonTextBox
-        Private _ShowLabel As Boolean = True
         Private _Value As Decimal
         Private _MinimumValue As Decimal = Decimal.MinValue
         Private _MaximumValue As Decimal = Decimal.MaxValue
@@ -184,35 +139,18 @@ Namespace GallaTor.Winforms.KryptonToolkit.Controls
         Public Event ValueChanged As EventHandler
 
         Public Sub New()
-            _Label = New KryptonLabel()
             _Box = New KryptonTextBox() With {.TextAlign = HorizontalAlignment.Right}
-            SuspendLayout()
-            Controls.Add(_Box)
-            Controls.Add(_Label)
-            ResumeLayout(False)
+            AddInput(_Box)
             AddHandler _Box.TextChanged, AddressOf Box_TextChanged
             ShowValue()
-            Height = LineHeight()
         End Sub
 
         Public Property LabelText As String
             Get
-                Return _Label.Text
+                Return Caption
             End Get
             Set(value As String)
-                _Label.Text = value
-                PerformLayout()
-            End Set
-        End Property
-
-        Public Property ShowLabel As Boolean
-            Get
-                Return _ShowLabel
-            End Get
-            Set(value As Boolean)
-                _ShowLabel = value
-                _Label.Visible = value
-                PerformLayout()
+                Caption = value
             End Set
         End Property
 
@@ -394,70 +332,28 @@ Namespace GallaTor.Winforms.KryptonToolkit.Controls
             _Box.ForeColor = If(fore.IsEmpty, SystemColors.WindowText, fore)
         End Sub
 
-        Private Function LineHeight() As Integer
-            Return LabeledLayout.LineHeight(_Label, _Box.PreferredHeight)
-        End Function
-
-        Protected Overrides Sub SetBoundsCore(x As Integer, y As Integer, width As Integer, height As Integer, specified As BoundsSpecified)
-            If _Box IsNot Nothing Then height = LineHeight()
-            MyBase.SetBoundsCore(x, y, width, height, specified)
-        End Sub
-
-        Protected Overrides Sub OnFontChanged(e As EventArgs)
-            MyBase.OnFontChanged(e)
-            If _Box Is Nothing Then Return
-            Height = LineHeight()
-            PerformLayout()
-        End Sub
-
-        Protected Overrides Sub OnLayout(e As LayoutEventArgs)
-            MyBase.OnLayout(e)
-            If _Box Is Nothing Then Return
-            LabeledLayout.Arrange(Me, _Label, _ShowLabel, _Box, Nothing, False)
-        End Sub
-
     End Class
 
     ''' <summary>A label, a text box with a file path and a "..." button that picks the file.</summary>
     Public Class LabeledOpenFileTextBox
-        Inherits KryptonUserControl
+        Inherits LabeledControl
 
-        Private ReadOnly _Label As KryptonLabel
         Private ReadOnly _Box As KryptonTextBox
         Private ReadOnly _Button As Button
-        Private _ShowLabel As Boolean = True
 
         Public Sub New()
-            _Label = New KryptonLabel()
             _Box = New KryptonTextBox()
             _Button = New Button() With {.Text = "...", .Font = New Font(FontFamily.GenericSansSerif, 6.75F), .UseVisualStyleBackColor = True}
-            SuspendLayout()
-            Controls.Add(_Box)
-            Controls.Add(_Button)
-            Controls.Add(_Label)
-            ResumeLayout(False)
+            AddInput(_Box, _Button)
             AddHandler _Button.Click, AddressOf Button_Click
-            Height = LineHeight()
         End Sub
 
         Public Property LabelText As String
             Get
-                Return _Label.Text
+                Return Caption
             End Get
             Set(value As String)
-                _Label.Text = value
-                PerformLayout()
-            End Set
-        End Property
-
-        Public Property ShowLabel As Boolean
-            Get
-                Return _ShowLabel
-            End Get
-            Set(value As Boolean)
-                _ShowLabel = value
-                _Label.Visible = value
-                PerformLayout()
+                Caption = value
             End Set
         End Property
 
@@ -486,28 +382,6 @@ Namespace GallaTor.Winforms.KryptonToolkit.Controls
                 dialog.Filter = "Fichiers SQL (*.sql)|*.sql|Tous les fichiers (*.*)|*.*"
                 If dialog.ShowDialog(Me) = DialogResult.OK Then _Box.Text = dialog.FileName
             End Using
-        End Sub
-
-        Private Function LineHeight() As Integer
-            Return LabeledLayout.LineHeight(_Label, _Box.PreferredHeight)
-        End Function
-
-        Protected Overrides Sub SetBoundsCore(x As Integer, y As Integer, width As Integer, height As Integer, specified As BoundsSpecified)
-            If _Box IsNot Nothing Then height = LineHeight()
-            MyBase.SetBoundsCore(x, y, width, height, specified)
-        End Sub
-
-        Protected Overrides Sub OnFontChanged(e As EventArgs)
-            MyBase.OnFontChanged(e)
-            If _Box Is Nothing Then Return
-            Height = LineHeight()
-            PerformLayout()
-        End Sub
-
-        Protected Overrides Sub OnLayout(e As LayoutEventArgs)
-            MyBase.OnLayout(e)
-            If _Box Is Nothing Then Return
-            LabeledLayout.Arrange(Me, _Label, _ShowLabel, _Box, _Button, False)
         End Sub
 
     End Class
