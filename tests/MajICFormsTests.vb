@@ -74,6 +74,7 @@ Public Class MajICFormsTests
         Dim id = ElementStocke().IdElement
         Using fElement = OuvrirElement(Element.Load(id), ModeMajObjet.Modification, evenements)
             Assert.Equal("Nb : 2", fElement.hgrTables.ValuesPrimary.Description)
+            Assert.True(fElement.btnModTable.Enabled And fElement.btnSupprTable.Enabled)
             Piloter(Of MajTable)(Sub() DoubleCliquer(fElement.dGridTables),
                 Sub(fTable)
                     Assert.Equal("Nb : 1", fTable.hgrInstructions.ValuesPrimary.Description)
@@ -202,6 +203,7 @@ Public Class MajICFormsTests
             AddHandler fTable.TableUpdated, Sub(s, e) evenements.Add(e)
             fTable.Show()
             Application.DoEvents()
+            Assert.True(fTable.btnModInstruction.Enabled And fTable.btnSupprInstruction.Enabled)
             Saisir(fTable.txtNOMTBL, Sub() fTable.txtNOMTBL.Text = "autre")
             Assert.Equal("AUTRE", fTable.txtNOMTBL.Text)
             fTable.btnClose.PerformClick()

@@ -329,7 +329,7 @@ Partial Public NotInheritable Class MajElement
         OpenTableForModification()
     End Sub
 
-    Private Sub dBindTables_CurrentChanged(sender As Object, e As EventArgs) Handles dBindTables.CurrentChanged
+    Private Sub dBindTables_CurrentChanged(sender As Object, e As EventArgs) Handles dBindTables.CurrentChanged, dGridTables.SelectionChanged
         MajBoutons()
     End Sub
 

@@ -282,6 +282,13 @@ Namespace Forms.MajIC
 		End Sub
 
 		''' <summary>
+		''' Modify and delete follow the selected row.
+		''' </summary>
+		Private Sub dGridInstructions_SelectionChanged(ByVal sender As Object, ByVal e As EventArgs) Handles dGridInstructions.SelectionChanged
+			MajBoutons()
+		End Sub
+
+		''' <summary>
 		''' Gestionnaire du clic sur le bouton <i>Valider</i>
 		''' </summary>
 		Private Sub btnValider_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnValider.Click
