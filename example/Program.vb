@@ -25,12 +25,20 @@ Module Program
             AddTransient(Of MajInstruction)().
             BuildServiceProvider()
 
+        ' The element that "element <id>" and "panel <id>" name.
+        Dim elt As Element = If(args.Length > 1, Element.Load(CInt(args(1))), Nothing)
+        If args.Length > 1 AndAlso elt Is Nothing Then
+            Console.Error.WriteLine("Aucun élément {0} dans la base.", args(1))
+            Environment.ExitCode = 1
+            Return
+        End If
+
         Select Case If(args.Length > 0, args(0), String.Empty)
             Case "element"
                 Dim fElement = services.GetRequiredService(Of MajElement)()
                 fElement.ModeAdmin = True
                 If args.Length > 1 Then
-                    fElement.LoadElement(Element.Load(CInt(args(1))), ModeMajObjet.Modification)
+                    fElement.LoadElement(elt, ModeMajObjet.Modification)
                 Else
                     ' A new file element, as the grid's empty cell makes it.
                     fElement.LoadElement(New MajICPanel(1, 1).CurrentElement, ModeMajObjet.Ajout)
@@ -38,7 +46,7 @@ Module Program
                 AddHandler fElement.ElementUpdated, Sub(s, e) Console.WriteLine("{0}: élément {1}", e.Action, e.CurrentElement.IdElement)
                 Application.Run(fElement)
             Case "panel"
-                Dim panel As New MajICPanel(Element.Load(CInt(args(1)))) With {.Location = New Point(12, 12)}
+                Dim panel As New MajICPanel(elt) With {.Location = New Point(12, 12)}
                 If args.Length > 2 Then panel.ProgrammeAffiche = New RefProgramme With {.IdProgramme = CInt(args(2))}
                 Application.Run(Hote("MajICPanel", panel))
             Case "sqlfile"
