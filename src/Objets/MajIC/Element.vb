@@ -41,15 +41,15 @@ Namespace Global.Lordaren.Elevage.Objets.MajIC
             Return True
         End Function
 
-        Friend Overrides Function Signature() As String
-            Return Joindre(NumLigne, NumColonne, TypePanel, Titre, Description, ProcGlobaleDebutFullName, ProcGlobaleFinFullName, ModeRechargement,
-                           Joindre(Tables.Select(Function(t) t.ObjectId.ToString() & t.Signature()).ToArray()))
+        Friend Overrides Function Champs() As String
+            Return Joindre(NumLigne, NumColonne, TypePanel, Titre, Description, ProcGlobaleDebutFullName, ProcGlobaleFinFullName, ModeRechargement)
         End Function
 
-        Friend Overrides Sub MarquerEnregistre()
-            Tables.ForEach(Sub(t) t.MarquerEnregistre())
-            MyBase.MarquerEnregistre()
-        End Sub
+        Friend Overrides ReadOnly Property Enfants As IEnumerable(Of ObjetMajIC)
+            Get
+                Return Tables
+            End Get
+        End Property
 
         ''' <summary>
         ''' Reads an element with its tables, their instructions and its programmations; Nothing
@@ -116,7 +116,7 @@ Namespace Global.Lordaren.Elevage.Objets.MajIC
         ''' save is told to the user, leaves the objects as they were and returns False.
         ''' </summary>
         Public Function SaveToDatabase() As Boolean
-            Dim nouveaux As List(Of ObjetMajIC) = New ObjetMajIC() {Me}.Concat(Tables).Concat(Tables.SelectMany(Function(t) t.InstructionsSql)).Where(Function(o) Not o.EstPersistant).ToList()
+            Dim nouveaux As List(Of ObjetMajIC) = New ObjetMajIC() {Me}.Concat(Tables).Concat(Tables.SelectMany(Function(t) t.Enfants)).Where(Function(o) Not o.EstPersistant).ToList()
             Try
                 Using cnx = BaseMajIC.Ouvrir(), tr = cnx.BeginTransaction()
                     Dim sql As String = If(EstPersistant,

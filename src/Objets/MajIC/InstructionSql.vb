@@ -63,7 +63,7 @@ Namespace Global.Lordaren.Elevage.Objets.MajIC
             Return True
         End Function
 
-        Friend Overrides Function Signature() As String
+        Friend Overrides Function Champs() As String
             Return Joindre(Ordre, CodeConnexion, RequeteSql, AvecDepartement, Departement, TimeOutSeconds)
         End Function
 

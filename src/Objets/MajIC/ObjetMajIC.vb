@@ -77,11 +77,30 @@ Namespace Global.Lordaren.Elevage.Objets.MajIC
         End Property
 
         ''' <summary>
+        ''' The object's own stored fields, as one string.
+        ''' </summary>
+        Friend MustOverride Function Champs() As String
+
+        ''' <summary>
+        ''' The children that are saved with the object, and whose changes make it dirty.
+        ''' </summary>
+        Friend Overridable ReadOnly Property Enfants As IEnumerable(Of ObjetMajIC)
+            Get
+                Return Enumerable.Empty(Of ObjetMajIC)()
+            End Get
+        End Property
+
+        ''' <summary>
         ''' The stored fields and children, as one string that changes when any of them does.
         ''' </summary>
-        Friend MustOverride Function Signature() As String
+        Private Function Signature() As String
+            Return Joindre(Champs(), Joindre(Enfants.Select(Function(o) o.ObjectId.ToString() & o.Signature()).ToArray()))
+        End Function
 
-        Friend Overridable Sub MarquerEnregistre()
+        Friend Sub MarquerEnregistre()
+            For Each enfant In Enfants
+                enfant.MarquerEnregistre()
+            Next
             _Original = Signature()
         End Sub
 

@@ -41,15 +41,15 @@ Namespace Global.Lordaren.Elevage.Objets.MajIC
             Return True
         End Function
 
-        Friend Overrides Function Signature() As String
-            Return Joindre(TitreTable, NomTableLocale, ProcDebutFullName, ProcChargementFullName, ProcFinFullName, ModeEffacement, SqlEffacement,
-                           Joindre(InstructionsSql.Select(Function(i) i.ObjectId.ToString() & i.Signature()).ToArray()))
+        Friend Overrides Function Champs() As String
+            Return Joindre(TitreTable, NomTableLocale, ProcDebutFullName, ProcChargementFullName, ProcFinFullName, ModeEffacement, SqlEffacement)
         End Function
 
-        Friend Overrides Sub MarquerEnregistre()
-            InstructionsSql.ForEach(Sub(i) i.MarquerEnregistre())
-            MyBase.MarquerEnregistre()
-        End Sub
+        Friend Overrides ReadOnly Property Enfants As IEnumerable(Of ObjetMajIC)
+            Get
+                Return InstructionsSql
+            End Get
+        End Property
 
         Friend Shared Function Lire(r As IDataRecord) As Table
             Dim tbl As New Table With {
