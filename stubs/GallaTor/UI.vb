@@ -80,19 +80,19 @@ Namespace GallaTor.UI.Core
         End Function
 
         Public Shared Sub MessageCritical(title As String, text As String)
-            If Responder IsNot Nothing Then
-                Responder.Invoke(title, text)
-                Return
-            End If
-            MessageBox.Show(text, title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Informer(title, text, MessageBoxIcon.Error)
         End Sub
 
         Public Shared Sub MessageInformation(title As String, text As String)
+            Informer(title, text, MessageBoxIcon.Information)
+        End Sub
+
+        Private Shared Sub Informer(title As String, text As String, icon As MessageBoxIcon)
             If Responder IsNot Nothing Then
                 Responder.Invoke(title, text)
-                Return
+            Else
+                MessageBox.Show(text, title, MessageBoxButtons.OK, icon)
             End If
-            MessageBox.Show(text, title, MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Sub
 
     End Class
