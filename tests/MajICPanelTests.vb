@@ -34,6 +34,13 @@ Public Class MajICPanelTests
         panel.ProgrammeAffiche = New RefProgramme With {.IdProgramme = 7}
         Assert.True(panel.Ck.Checked)
         Assert.Equal(1, Compter("SELECT count(*) FROM ic_programmation"))
+
+        ' The ticked cell becomes a new file placeholder; the stored programmation stays.
+        panel.ResetToFichier()
+        Assert.Equal({"NOUV.", "Nouvel élément"}, {panel.LblNom.Text, panel.ToolTip1.GetToolTip(panel.LblNom)})
+        Assert.Equal({"NOUV.", TypePanel.Fichier.ToString()}, {panel.CurrentElement.Titre, panel.CurrentElement.TypePanel.ToString()})
+        Assert.False(panel.Ck.Checked Or panel.Ck.Enabled)
+        Assert.Equal(elt.IdElement & "/7", CStr(Executer("SELECT code_element || '/' || code_programme FROM ic_programmation")))
     End Sub
 
     <Fact>

@@ -341,8 +341,8 @@ Namespace Controls.MajIC
             ' The element is reloaded from the database by its id, so Programmations shows what
             ' was stored rather than what was assumed. Refresh then sets the checkbox from that
             ' list. When it matches the current state, setting Checked raises no further
-            ' CheckedChanged.
-            Me._Element = Objets.MajIC.Element.Load(Me._Element.IdElement)
+            ' CheckedChanged. An element that has no row yet is kept as it is.
+            Me._Element = If(Objets.MajIC.Element.Load(Me._Element.IdElement), Me._Element)
             Me.Refresh()
         End Sub
 
