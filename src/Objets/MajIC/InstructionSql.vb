@@ -79,7 +79,6 @@ Namespace Global.Lordaren.Elevage.Objets.MajIC
                 .TimeOutSeconds = CInt(r("time_out_seconds"))
             }
             instr.LireResultats(r)
-            instr.MarquerEnregistre()
             Return instr
         End Function
 
