@@ -188,21 +188,20 @@ Public Class MajICFormsTests
     Public Sub ClosingAChangedTableAsksAndValidatesOnYes()
         Dim messages = Preparer(UserMessageResponse.Yes)
         Dim evenements As New List(Of TableUpdatedEventArgs)
-        Using fTable = Services().GetRequiredService(Of MajTable)()
-            fTable.ModeAdmin = True
-            fTable.LoadTable(Element.Load(ElementStocke().IdElement).Tables(0), ModeMajObjet.Modification)
-            AddHandler fTable.TableUpdated, Sub(s, e) evenements.Add(e)
-            fTable.Show()
-            Application.DoEvents()
+        Dim ouvrir = Function()
+                         Dim f = Services().GetRequiredService(Of MajTable)()
+                         f.ModeAdmin = True
+                         f.LoadTable(Element.Load(ElementStocke().IdElement).Tables(0), ModeMajObjet.Modification)
+                         AddHandler f.TableUpdated, Sub(s, e) evenements.Add(e)
+                         f.Show()
+                         Application.DoEvents()
+                         Return f
+                     End Function
+        Using fTable = ouvrir()
             fTable.btnClose.PerformClick()
             Assert.Empty(messages)
         End Using
-        Using fTable = Services().GetRequiredService(Of MajTable)()
-            fTable.ModeAdmin = True
-            fTable.LoadTable(Element.Load(ElementStocke().IdElement).Tables(0), ModeMajObjet.Modification)
-            AddHandler fTable.TableUpdated, Sub(s, e) evenements.Add(e)
-            fTable.Show()
-            Application.DoEvents()
+        Using fTable = ouvrir()
             Assert.True(fTable.btnModInstruction.Enabled And fTable.btnSupprInstruction.Enabled)
             Saisir(fTable.txtNOMTBL, Sub() fTable.txtNOMTBL.Text = "autre")
             Assert.Equal("AUTRE", fTable.txtNOMTBL.Text)

@@ -2,7 +2,6 @@ Imports GallaTor.UI.Core
 Imports Lordaren.Elevage.Objets.MajIC
 Imports Lordaren.Elevage.Winforms.KryptonToolkit.Forms.MajIC
 Imports Microsoft.Extensions.DependencyInjection
-Imports Npgsql
 
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
@@ -34,8 +33,7 @@ Friend Module Outils
     End Function
 
     Friend Function Executer(sql As String) As Object
-        Using cnx As New NpgsqlConnection(BaseMajIC.ChaineConnexion), cmd As New NpgsqlCommand(sql, cnx)
-            cnx.Open()
+        Using cnx = BaseMajIC.Ouvrir(), cmd = BaseMajIC.Commande(cnx, Nothing, sql)
             Return cmd.ExecuteScalar()
         End Using
     End Function
