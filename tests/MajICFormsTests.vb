@@ -110,6 +110,18 @@ Public Class MajICFormsTests
         Assert.Equal(ActionRealiseSurObjet.Annulation, evenements.Single().Action)
         Assert.Equal("FIC", evenements.Single().CurrentElement.Titre)
         Assert.Equal("FIC", Element.Load(id).Titre)
+        UserMessage.Responder = Function(titre, texte) UserMessageResponse.Yes
+        evenements.Clear()
+        Using fElement = OuvrirElement(Element.Load(id), ModeMajObjet.Modification, evenements)
+            Saisir(fElement.txtTitre, Sub() fElement.txtTitre.Text = "")
+            fElement.btnCancel.PerformClick()
+            Assert.True(fElement.Visible)
+            Saisir(fElement.txtTitre, Sub() fElement.txtTitre.Text = "fic2")
+            fElement.btnCancel.PerformClick()
+            Assert.False(fElement.Visible)
+        End Using
+        Assert.Equal(ActionRealiseSurObjet.Modification, evenements.Single().Action)
+        Assert.Equal("FIC2", Element.Load(id).Titre)
     End Sub
 
     <Fact>

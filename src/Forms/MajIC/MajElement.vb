@@ -217,7 +217,9 @@ Partial Public NotInheritable Class MajElement
                                                         "Les caractéristiques de cet élément ont été modifiées." & Environment.NewLine &
                                                         "Voulez-vous valider ces modifications ?")
             If reponse = UserMessageResponse.Yes Then
+                ' Valider closes the form once saved, or keeps it open with its edits when refused.
                 btnValider_Click(btnCancel, EventArgs.Empty)
+                Return
             End If
         End If
         _Element.Reload()
