@@ -222,6 +222,12 @@ Public Class MajICFormsTests
         Assert.Contains("modifiées", messages.Single())
         Assert.Equal(ActionRealiseSurObjet.Modification, evenements.Single().Action)
         Assert.Equal("AUTRE", evenements.Single().CurrentTable.TitreTable)
+        Using fTable = ouvrir()
+            Saisir(fTable.txtNOMTBL, Sub() fTable.txtNOMTBL.Text = "")
+            fTable.btnClose.PerformClick()
+            Assert.True(fTable.Visible)
+        End Using
+        Assert.Single(evenements)
     End Sub
 
     Private Shared Function OuvrirInstruction(instr As InstructionSql, mode As ModeMajObjet, evenements As List(Of InstructionUpdatedEventArgs)) As MajInstruction

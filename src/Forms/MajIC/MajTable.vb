@@ -310,19 +310,22 @@ Namespace Forms.MajIC
 		Private Sub btnClose_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnClose.Click
 			If _Table Is Nothing Then Exit Sub
 			' The user is asked only when the table has changes. The wording depends on whether
-			' the table is already persisted.
+			' the table is already persisted. On Yes, Valider closes the window, or keeps it open
+			' when validation fails.
 			If _Table.IsDirty Then
 				If _Table.EstPersistant Then
 					If UserMessage.MessageQuestion(MessageQuestionType.Warning, "Table non validée !",
 					   "Les caractéristiques de cette table ont été modifiées." & Environment.NewLine & "Voulez-vous valider ces modifications ?") =
 					   UserMessageResponse.Yes Then
 						btnValider_Click(btnClose, EventArgs.Empty)
+						Exit Sub
 					End If
 				Else
 					If UserMessage.MessageQuestion(MessageQuestionType.Warning, "Table non validée !",
 					   "Cette table est sur le point d'être créée." & Environment.NewLine & "Voulez-vous valider la création de cette table ?") =
 					  UserMessageResponse.Yes Then
 						btnValider_Click(btnClose, EventArgs.Empty)
+						Exit Sub
 					End If
 				End If
 			End If
