@@ -259,6 +259,12 @@ Public Class MajICFormsTests
         Assert.Equal(ActionRealiseSurObjet.Modifier, evenements(0).Action)
         Assert.Equal(ActionRealiseSurObjet.Creer, evenements(1).Action)
         Assert.Equal({"SELECT 2", "5400"}, {evenements(0).CurrentInstruction.RequeteSql, CStr(evenements(0).CurrentInstruction.TimeOutSeconds)})
+        UserMessage.Responder = Function(titre, texte) UserMessageResponse.Yes
+        Using fInstr = OuvrirInstruction(New InstructionSql With {.CodeConnexion = ConnexionRechargement.InfocentreOS}, ModeMajObjet.Creation, evenements)
+            fInstr.Btn_Close.PerformClick()
+            Assert.True(fInstr.Visible)
+        End Using
+        Assert.Equal(2, evenements.Count)
     End Sub
 
     <Fact>

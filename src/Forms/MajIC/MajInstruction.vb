@@ -248,8 +248,10 @@ Public NotInheritable Class MajInstruction
                                         Environment.NewLine &
                                         "Voulez-vous valider ces modifications ?") = UserMessageResponse.Yes Then
 
-                ' Answering No falls through to Close below and the edits are discarded.
+                ' Answering No falls through to Close below and the edits are discarded. Valider
+                ' closes the form itself, or keeps it open when validation fails.
                 Btn_Valider_Click(Btn_Close, EventArgs.Empty)
+                Return
 
             End If
 
@@ -262,6 +264,7 @@ Public NotInheritable Class MajInstruction
                                         "Voulez-vous valider la création de cette instruction SQL ?") = UserMessageResponse.Yes Then
 
                 Btn_Valider_Click(Btn_Close, EventArgs.Empty)
+                Return
 
             End If
 
