@@ -16,7 +16,7 @@ Namespace Controls.Belterex.Design
 Public NotInheritable Class BovinSelectorActionList
     Inherits DesignerActionList
 
-    Public Sub New(component As System.ComponentModel.IComponent)
+    Public Sub New(component As IComponent)
         MyBase.New(component)
     End Sub
 
@@ -100,8 +100,7 @@ End Class
         Public Overrides ReadOnly Property ActionLists As DesignerActionListCollection
             Get
                 Dim Collection As New DesignerActionListCollection()
-                Dim actionList1 As New BovinSelectorActionList(Control)
-                Collection.Add(actionList1)
+                Collection.Add(New BovinSelectorActionList(Control))
                 Return Collection
             End Get
         End Property

@@ -22,7 +22,7 @@ Public NotInheritable Class LabeledBovinSelectorActionList
     ''' </summary>
     Private ReadOnly _Control As LabeledBovinSelector
 
-    Public Sub New(component As System.ComponentModel.IComponent)
+    Public Sub New(component As IComponent)
         MyBase.New(component)
 
         _Control = CType(component, LabeledBovinSelector)
@@ -105,8 +105,7 @@ End Class
         Public Overrides ReadOnly Property ActionLists As DesignerActionListCollection
             Get
                 Dim Collection As New DesignerActionListCollection()
-                Dim actionList1 As New LabeledBovinSelectorActionList(Control)
-                Collection.Add(actionList1)
+                Collection.Add(New LabeledBovinSelectorActionList(Control))
                 Return Collection
             End Get
         End Property
