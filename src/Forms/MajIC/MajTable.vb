@@ -1,5 +1,4 @@
 Imports GallaTor.Common
-Imports GallaTor.Exceptions
 Imports GallaTor.Extensions
 Imports GallaTor.Objets.Core
 Imports GallaTor.UI.Core
