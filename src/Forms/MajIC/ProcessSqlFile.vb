@@ -10,12 +10,6 @@ Namespace Forms.MajIC
 ''' <remarks></remarks>
 Partial Public NotInheritable Class ProcessSqlFile
 
-#Region "Variables internes"
-
-    Private _Initialized As Boolean
-
-#End Region
-
 #Region "Constructeurs"
 
     ''' <summary>
