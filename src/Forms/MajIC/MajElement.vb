@@ -170,7 +170,6 @@ Partial Public NotInheritable Class MajElement
                 AddHandler fMajTable.TableUpdated, AddressOf fMajTable_TableUpdated
                 fMajTable.LoadTable(myTable, ModeMajObjet.Modification)
                 fMajTable.ShowDialog(InitialFormPosition.CenterOwner, Me)
-                fMajTable.Dispose()
                 RemoveHandler fMajTable.TableUpdated, AddressOf fMajTable_TableUpdated
             End Using
         End If
