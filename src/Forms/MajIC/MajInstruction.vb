@@ -146,16 +146,16 @@ Public NotInheritable Class MajInstruction
 
     Private Sub LoadCombos()
 
-        Dim sicc As New ConnexionRechargementComboItemCollection()
-        sicc.Add(ConnexionRechargement.Inconnu, "[Non défini]")
-        sicc.Add(ConnexionRechargement.InfocentreEDE67, "Infocentre EDE67 - Dept. 67")
-        sicc.Add(ConnexionRechargement.InfocentreEDE68, "Infocentre EDE68 - Dept. 68")
-        sicc.Add(ConnexionRechargement.InfocentreEDE52, "Infocentre EDE52 - Dept. 52")
-        sicc.Add(ConnexionRechargement.Infocentre3CE, "Infocentre 3CE - Dept. 52/57/67/68")
-        sicc.Add(ConnexionRechargement.InfocentreOS, "Infocentre OS Vosgienne")
-        sicc.Add(ConnexionRechargement.InfocentreICC, "Infocentre complémentaire (icmirroir)")
-        sicc.Add(ConnexionRechargement.InfocentreGDS67, "Infocentre GDS 67")
-        sicc.Add(ConnexionRechargement.InfocentreGDS68, "Infocentre GDS 68")
+        Dim connexions As New ConnexionRechargementComboItemCollection()
+        connexions.Add(ConnexionRechargement.Inconnu, "[Non défini]")
+        connexions.Add(ConnexionRechargement.InfocentreEDE67, "Infocentre EDE67 - Dept. 67")
+        connexions.Add(ConnexionRechargement.InfocentreEDE68, "Infocentre EDE68 - Dept. 68")
+        connexions.Add(ConnexionRechargement.InfocentreEDE52, "Infocentre EDE52 - Dept. 52")
+        connexions.Add(ConnexionRechargement.Infocentre3CE, "Infocentre 3CE - Dept. 52/57/67/68")
+        connexions.Add(ConnexionRechargement.InfocentreOS, "Infocentre OS Vosgienne")
+        connexions.Add(ConnexionRechargement.InfocentreICC, "Infocentre complémentaire (icmirroir)")
+        connexions.Add(ConnexionRechargement.InfocentreGDS67, "Infocentre GDS 67")
+        connexions.Add(ConnexionRechargement.InfocentreGDS68, "Infocentre GDS 68")
 
         Dim departements As New StringComboItemCollection()
         departements.Add("", "[Non défini]")
@@ -164,7 +164,7 @@ Public NotInheritable Class MajInstruction
         departements.Add("52", "52 - HAUTE-MARNE")
         departements.Add("57", "57 - MOSELLE")
 
-        Me.cmbTypeConnexionIC.Initialize(sicc)
+        Me.cmbTypeConnexionIC.Initialize(connexions)
         Me.cmbDepartement.Initialize(departements)
     End Sub
 
