@@ -192,7 +192,7 @@ Public NotInheritable Class LabeledBovinSelector
   ''' <summary>
   ''' Re-raises the event with this control as sender, not the inner selector.
   ''' </summary>
-  Private Sub ctlBovin_Bovinchanged(sender As Object, e As EventArgs) Handles ctlBovin.BovinChanged
+  Private Sub ctlBovin_BovinChanged(sender As Object, e As EventArgs) Handles ctlBovin.BovinChanged
     OnBovinChanged(e)
   End Sub
 
