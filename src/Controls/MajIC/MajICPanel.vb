@@ -302,7 +302,7 @@ Namespace Controls.MajIC
         ''' <summary>
         ''' Prendre en compte le changement de programme.
         ''' </summary>
-        ''' <param name="sender">Objet à l'origine de l'éévènement.</param>
+        ''' <param name="sender">Objet à l'origine de l'évènement.</param>
         ''' <param name="e">Arguments de l'évènement.</param>
         Private Sub Ck_CheckedChanged(sender As Object, e As EventArgs) Handles Ck.CheckedChanged
             ' Refresh and SetCheckBoxEnable clear the checkbox when no programme is displayed,
@@ -349,7 +349,7 @@ Namespace Controls.MajIC
         ''' <summary>
         ''' Prendre en compte un clic sur le panel.
         ''' </summary>
-        ''' <param name="sender">Objet à l'origine de l'éévènement.</param>
+        ''' <param name="sender">Objet à l'origine de l'évènement.</param>
         ''' <param name="e">Arguments de l'évènement.</param>
         Private Sub Controls_MouseDown(sender As Object, e As MouseEventArgs) Handles LblNom.MouseDown, LblTitre.MouseDown, LblInfoMaj.MouseDown
             ' Clicks on the labels are re-raised with the panel as sender. The checkbox is not
@@ -360,7 +360,7 @@ Namespace Controls.MajIC
         ''' <summary>
         ''' Prendre en compte le double clic sur le panel.
         ''' </summary>
-        ''' <param name="sender">Objet à l'origine de l'éévènement.</param>
+        ''' <param name="sender">Objet à l'origine de l'évènement.</param>
         ''' <param name="e">Arguments de l'évènement.</param>
         Private Sub Controls_DoubleClick(sender As Object, e As EventArgs) Handles LblNom.DoubleClick, LblTitre.DoubleClick, LblInfoMaj.DoubleClick
             RaiseEvent DoubleClick(Me, e)
@@ -375,7 +375,7 @@ End Namespace
 
 Namespace Forms.MajIC
     ''' <summary>
-    ''' Arguments de l'évènement lors de la suppression d'un élément.
+    ''' Arguments de l'évènement lors de la mise à jour d'un élément.
     ''' </summary>
     Public NotInheritable Class ElementUpdatedEventArgs
         Inherits EventArgs
@@ -406,7 +406,7 @@ Namespace Forms.MajIC
     End Class
 
     ''' <summary>
-    ''' Arguments de l'évènement lors de la suppression d'une instruction.
+    ''' Arguments de l'évènement lors de la mise à jour d'une instruction.
     ''' </summary>
     Public NotInheritable Class InstructionUpdatedEventArgs
         Inherits EventArgs
